@@ -483,6 +483,15 @@ Public Class Online
     End Sub
 End Class
 
+''' <summary>
+''' タブのタイプ番号
+''' </summary>
+Public Enum TabType
+    Have = 0
+    Place = 1
+    Take = 2
+End Enum
+
 'タブデータ
 Public Class TabData
     Public Name As String
@@ -621,6 +630,7 @@ Public Class OnlineFiles
                     '取得したバイトデータからファイルのデータを作成
                     CreateFile(fileNameByte, fileDataByte)
                     Diagnostics.Debug.WriteLine("ファイル作成完了")
+                    Return True
                 End Using
             End Using
         Catch ex As Exception
@@ -741,6 +751,22 @@ Public Class SizeControler
     Public controls_size As List(Of Size)
     Public controls_location As List(Of Point)
     Public BeforeSize As Size
+
+    ''' <summary>
+    ''' 子コントロールのサイズと位置、親のサイズを記録する
+    ''' </summary>
+    ''' <param name="this">サイズを変更するコントロール</param>
+    Public Sub New(ByVal this As Control)
+        controls = New List(Of Control)
+        controls_size = New List(Of Size)
+        controls_location = New List(Of Point)
+        For Each ctrl As Control In this.Controls
+            controls.Add(ctrl)
+            controls_size.Add(ctrl.Size)
+            controls_location.Add(ctrl.Location)
+        Next
+        BeforeSize = this.Size
+    End Sub
 
     Public Sub SetSize(ByVal size As Size)
         ' Scaling is always from the recorded original sizes and positions, so repeated calls do

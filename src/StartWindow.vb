@@ -26,13 +26,13 @@ Public Class StartWindow
             ol.Send("LOGIN/" & USER_NAME & "/" & USER_PASSWORD)
             If ol.Take(1) Then
                 USER_ENABLED = True
-                USER_IMAGE = New Bitmap(AppPath() & "\datas\user.png")
+                USER_IMAGE = New Bitmap(IO.Path.Combine(AppPath(), "datas", "user.png"))
                 PictureBox1.BackgroundImage = USER_IMAGE
             Else
                 USER_ENABLED = False
                 USER_NAME = "Default"
                 USER_PASSWORD = "Default"
-                USER_IMAGE = New Bitmap(AppPath() & "\datas\who.png")
+                USER_IMAGE = New Bitmap(IO.Path.Combine(AppPath(), "datas", "who.png"))
                 PictureBox1.BackgroundImage = USER_IMAGE
                 MsgBox("ログインできませんでした。", MsgBoxStyle.Exclamation)
             End If
@@ -40,7 +40,7 @@ Public Class StartWindow
             USER_ENABLED = False
             USER_NAME = "Default"
             USER_PASSWORD = "Default"
-            USER_IMAGE = New Bitmap(AppPath() & "\datas\who.png")
+            USER_IMAGE = New Bitmap(IO.Path.Combine(AppPath(), "datas", "who.png"))
             PictureBox1.BackgroundImage = USER_IMAGE
             MsgBox("ログインできませんでした。", MsgBoxStyle.Exclamation)
         End If
@@ -75,7 +75,7 @@ Public Class StartWindow
         USER_ENABLED = False
         USER_NAME = "Default"
         USER_PASSWORD = "Default"
-        PictureBox1.BackgroundImage = Image.FromFile(AppPath() & "\datas\who.png")
+        PictureBox1.BackgroundImage = Image.FromFile(IO.Path.Combine(AppPath(), "datas", "who.png"))
     End Sub
 
     Private Sub アイコン変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles アイコン変更ToolStripMenuItem.Click
@@ -96,7 +96,7 @@ Public Class StartWindow
                 USER_IMAGE.Dispose()
                 USER_IMAGE = nwbmp.Clone
                 PictureBox1.BackgroundImage = USER_IMAGE
-                nwbmp.Save(AppPath() & "\datas\user.png", Imaging.ImageFormat.Png)
+                nwbmp.Save(IO.Path.Combine(AppPath(), "datas", "user.png"), Imaging.ImageFormat.Png)
                 nwbmp.Dispose()
             Catch ex As Exception
                 MsgBox("エラー" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
@@ -269,6 +269,15 @@ Public Class StartWindow
 
     Private Sub ToolStripTextBox2_Click(sender As Object, e As EventArgs) Handles ToolStripTextBox2.Click
 
+    End Sub
+
+    Private Sub 終了FToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 終了FToolStripMenuItem.Click
+        Close()
+    End Sub
+
+    Private Sub 表示OToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 表示OToolStripMenuItem.Click
+        Show()
+        Activate()
     End Sub
 
     Private Async Sub InitializeAsync()
