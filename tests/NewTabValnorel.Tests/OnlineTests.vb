@@ -1,0 +1,38 @@
+''' <summary>Online in Data.vb against the stand-in server.</summary>
+Public Class OnlineTests
+    <Fact>
+    Public Sub UploadThenDownloadGiveTheSameBytes()
+        Ui.Start()
+        Dim bytes(2499) As Byte
+        Call New Random(1).NextBytes(bytes)
+        Ui.Run(Sub()
+                   Dim up As New Online("localhost", Ui.Server.Port)
+                   up.Send("UPLOAD/taro/Chunks/三つの塊/2026年12月16日1:00/Chunks/ファイル")
+                   Assert.Equal("TRUE", up.Take(-1))
+                   Assert.True(up.Upload(bytes))
+                   Assert.Equal("TRUE", up.Take(-1))
+                   up.Close()
+                   Dim down As New Online("localhost", Ui.Server.Port)
+                   down.Send("DOWNLOAD/Chunks")
+                   Assert.Equal(bytes, down.Download())
+                   down.Close()
+                   Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is UploadInfo)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoginTakesTheServersPortsOnlyWhenItPasses()
+        Ui.Start()
+        Ui.Run(Sub()
+                   Dim ol As New Online("localhost", Ui.Server.Port)
+                   ol.Send("LOGIN/hanako/hanako123")
+                   Assert.True(ol.Take(1))
+                   Assert.Equal({Ui.Server.Port}, Data.Ports)
+                   ol.Send("LOGIN/hanako/wrong")
+                   Assert.False(ol.Take(1))
+                   Assert.Equal({Data.ONLINE_DATA_PORT, Ui.Server.Port}, Data.Ports)
+                   ol.Close()
+                   Data.Ports.RemoveAt(0)
+               End Sub)
+    End Sub
+End Class
