@@ -119,7 +119,7 @@ Public Class NewTab
             Case "新着順"
                 For setBig = 1 To (SelectWebs.Count - 1) ^ 2
                     For computing = SelectWebs.Count - 1 To 1 Step -1
-                        If Data.TimeThanBig(SelectWebs(computing).Time, SelectWebs(computing - 1).Time) = False Then
+                        If Data.TimeThanBig(SelectWebs(computing).Time, SelectWebs(computing - 1).Time) = True Then
                             'SWAP
                             Dim m As WebData = SelectWebs(computing).Clone
                             SelectWebs(computing) = SelectWebs(computing - 1)

@@ -109,7 +109,7 @@ Friend Module Ui
         Return texts
     End Function
 
-    ''' <summary>Opens StartWindow once, logged in as taro, as the program's start does. Forms are read
+    ''' <summary>Opens StartWindow once, as the program's start does; then logged in as taro, lists reloaded. Forms are read
     ''' in Run, on the forms' thread, as My.Forms keeps its default instances per thread.</summary>
     Public Function Start() As StartWindow
         If Not Started Then
@@ -122,6 +122,7 @@ Friend Module Ui
                 Data.USER_ENABLED = True
                 Data.USER_NAME = "taro"
                 w = Forms.StartWindow
+                w.NewTab1.Reload()
             End Sub)
         Return w
     End Function
