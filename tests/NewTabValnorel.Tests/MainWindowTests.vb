@@ -53,4 +53,95 @@ Public Class MainWindowTests
                    tab.ComboBox1.Text = "アイウエオ順"
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub OpenUnpacksAWebPostIntoTheWebArea()
+        Dim w = Ui.Start()
+        Dim texts = Ui.Run(Sub()
+                               Ui.SelectRow(w.NewTab1.ListView2, "NewTabWeb.com")
+                               w.NewTab1.表示OToolStripMenuItem.PerformClick()
+                               Assert.True(IO.File.Exists(Ui.AppFile("download", "NewTabWeb.com.zip")))
+                               Assert.True(IO.File.Exists(Ui.AppFile("download-directory", "NewTabWeb.com", "index.html")))
+                               Assert.EndsWith("index.html", w.WebView21.Source.LocalPath)
+                               Assert.Equal(0, w.Controls.GetChildIndex(w.WebView21))
+                               w.NewTab1.ListView2.Items.Add(New ListViewItem({"../../outside", "", "", "", "WEB"}))
+                               Ui.SelectRow(w.NewTab1.ListView2, "../../outside")
+                               w.NewTab1.表示OToolStripMenuItem.PerformClick()
+                           End Sub)
+        Assert.Equal({"ファイル名が正しくありません。"}, texts)
+    End Sub
+
+    <Fact>
+    Public Sub FavouritesTakeWebPostsOnlyAndOpenThem()
+        Dim w = Ui.Start()
+        IO.File.WriteAllText(Ui.AppFile("datas", "favorite.ini"), "[FAVORITE]" & vbCrLf & "PAGE=[]" & vbCrLf)
+        Dim texts = Ui.Run(Sub()
+                               Ui.SelectRow(w.NewTab1.ListView2, "サンプルファイル")
+                               w.NewTab1.お気に入り追加FToolStripMenuItem.PerformClick()
+                               Ui.SelectRow(w.NewTab1.ListView2, "NewTabWeb.com")
+                               w.NewTab1.お気に入り追加FToolStripMenuItem.PerformClick()
+                               Assert.Equal("[,""NewTabWeb.com""]", Data.GetIniStr("FAVORITE", "PAGE", Ui.AppFile("datas", "favorite.ini")))
+                               Dim item = w.アクセスAToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).Single()
+                               Assert.Equal("NewTabWeb.com", item.Text)
+                               w.NewTab1.BringToFront()
+                               item.PerformClick()
+                               Assert.EndsWith("index.html", w.WebView21.Source.LocalPath)
+                               Assert.Equal(0, w.Controls.GetChildIndex(w.WebView21))
+                           End Sub)
+        Assert.Equal({"お気に入りはWEBのものだけにしてください。"}, texts)
+    End Sub
+
+    <Fact>
+    Public Sub CommentsListNewestFirstAndTakeOnlyPlainText()
+        Dim w = Ui.Start()
+        AddPost("CommentTest", "hanako").Comments.Add("jiro/最初/2026年12月05日9:00")
+        Dim rows As New List(Of String())
+        Dim texts = Ui.Run(Sub()
+                               w.NewTab1.Reload()
+                               Ui.SelectRow(w.NewTab1.ListView2, "CommentTest")
+                               w.NewTab1.コメントCToolStripMenuItem.PerformClick()
+                           End Sub, Sub(f)
+                                        Dim c = CType(f, Comment)
+                                        rows.Add(Ui.Rows(c.ListView1))
+                                        For Each message In {"", "a/b", "a""b", "a,b", "二番目"}
+                                            c.TextBox1.Text = message
+                                            c.Button1.PerformClick()
+                                        Next
+                                        rows.Add(Ui.Rows(c.ListView1))
+                                        Assert.Equal("二番目", c.ListView1.Items(0).SubItems(2).Text)
+                                        c.Close()
+                                    End Sub)
+        Assert.Equal({"jiro", "hanako"}, rows(0))
+        Assert.Equal({"taro", "jiro", "hanako"}, rows(1))
+        Assert.Equal({"メッセージ内に「/」を含めないでください。", "メッセージ内に「""」を含めないでください。", "メッセージ内に「,」を含めないでください。"}, texts)
+    End Sub
+
+    <Fact>
+    Public Sub GoodCountsOncePerUser()
+        Dim w = Ui.Start()
+        Dim post = AddPost("GoodTest", "hanako")
+        Dim texts = Ui.Run(Sub()
+                               w.NewTab1.Reload()
+                               Ui.SelectRow(w.NewTab1.ListView2, "GoodTest")
+                               w.NewTab1.グッドToolStripMenuItem.PerformClick()
+                               w.NewTab1.グッドToolStripMenuItem.PerformClick()
+                           End Sub)
+        Assert.Equal({"送信完了。", "グッドは何回もつけれません。"}, texts)
+        Assert.Equal(1, post.Goods)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteTakesOnlyOnesOwnPost()
+        Dim w = Ui.Start()
+        Dim post = AddPost("DeleteTest", "taro")
+        Dim texts = Ui.Run(Sub()
+                               w.NewTab1.Reload()
+                               Ui.SelectRow(w.NewTab1.ListView2, "サンプルファイル")
+                               w.NewTab1.削除DToolStripMenuItem.PerformClick()
+                               Ui.SelectRow(w.NewTab1.ListView2, "DeleteTest")
+                               w.NewTab1.削除DToolStripMenuItem.PerformClick()
+                           End Sub)
+        Assert.Equal({"ユーザー名と、投稿者名が違っています。", "削除完了!"}, texts)
+        Assert.DoesNotContain(post, Ui.Server.Posts)
+    End Sub
 End Class
