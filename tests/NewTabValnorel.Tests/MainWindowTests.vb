@@ -144,4 +144,83 @@ Public Class MainWindowTests
         Assert.Equal({"ユーザー名と、投稿者名が違っています。", "削除完了!"}, texts)
         Assert.DoesNotContain(post, Ui.Server.Posts)
     End Sub
+
+    Private Shared Function MakeZip(name As String, size As Integer, ParamArray entries() As String) As String
+        Dim path = Ui.AppFile("download", name & ".zip")
+        IO.File.Delete(path)
+        Using zip = IO.Compression.ZipFile.Open(path, IO.Compression.ZipArchiveMode.Create)
+            For Each entry In entries
+                Dim bytes(size - 1) As Byte
+                Call New Random(size).NextBytes(bytes)
+                Using s = zip.CreateEntry(entry).Open()
+                    s.Write(bytes, 0, size)
+                End Using
+            Next
+        End Using
+        Return path
+    End Function
+
+    <Fact>
+    Public Sub UploadChecksTheZipAndPostsIt()
+        Dim w = Ui.Start()
+        IO.File.Delete(Ui.AppFile("datas", "upload.log"))
+        Dim web = MakeZip("UploadWeb", 10, "index.html"), big = MakeZip("UploadBig", 102400, "a.bin"), file = MakeZip("UploadFile", 10, "sub/index.html")
+        Dim types As New List(Of String)
+        Dim up As Upload = Nothing
+        Dim texts = Ui.Run(Sub() w.NewTab1.Button1.PerformClick(), Sub(f)
+                                                                       If TypeOf f Is Upload Then
+                                                                           up = f
+                                                                           For Each zip In {big, file, web}
+                                                                               up.Button1.PerformClick()
+                                                                               types.Add(up.TextBox5.Text)
+                                                                               If zip Is big Then up.Button2.PerformClick()
+                                                                           Next
+                                                                           For Each title In {"a,b", "a]", "a[", "a""b", ""}
+                                                                               up.TextBox2.Text = title
+                                                                               up.Button2.PerformClick()
+                                                                           Next
+                                                                           up.TextBox2.Text = "UploadWeb"
+                                                                           For Each detail In {"a,b", "a]", "a[", "a""b", "", "ページです"}
+                                                                               up.TextBox3.Text = detail
+                                                                               up.Button2.PerformClick()
+                                                                           Next
+                                                                       Else
+                                                                           Ui.ChooseFile(up.OpenFileDialog1, {big, file, web}(types.Count))
+                                                                       End If
+                                                                   End Sub)
+        Assert.Equal({"100KBを超えています。", "ファイル", "WEB"}, types)
+        Assert.Equal({"ファイルサイズが規定サイズを超えています。", "タイトルに「,」を含めないでください。", "タイトルに「]」を含めないでください。",
+                      "タイトルに「[」を含めないでください。", "タイトルに「""」を含めないでください。", "タイトルを空にしないでください。",
+                      "詳細に「,」を含めないでください。", "詳細に「]」を含めないでください。", "詳細に「[」を含めないでください。",
+                      "詳細に「""」を含めないでください。", "詳細を空にしないでください。", "アップロード完了!"}, texts)
+        Assert.Equal({"UploadWeb/ページです"}, IO.File.ReadAllLines(Ui.AppFile("datas", "upload.log")))
+        Assert.Equal(IO.File.ReadAllBytes(web), Ui.Server.Posts.Single(Function(p) p.Title = "UploadWeb").Zip)
+        Ui.Run(Sub()
+                   w.NewTab1.Reload()
+                   Assert.Contains("UploadWeb", Ui.Rows(w.NewTab1.ListView2))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TabKeysSetOnlyOnesOwnTab()
+        Dim w = Ui.Start()
+        Ui.Run(Sub()
+                   Dim list = w.NewTab1.ListView1
+                   Ui.SelectRow(list, "taro")
+                   For Each key In {Keys.Enter, Keys.ShiftKey Or Keys.Shift, Keys.Back}
+                       Ui.Press(list, key)
+                       Dim type = If(key = Keys.Enter, "1", If(key = Keys.Back, "0", "2"))
+                       Assert.Equal(Data.Tab(0).Type(), list.Items(0).SubItems(2).Text)
+                       Assert.Equal(Data.Tab(0).Color, list.Items(0).BackColor)
+                       Dim until = Now.AddSeconds(5)
+                       Do Until Ui.Server.Users(0)(2) = type OrElse Now > until
+                           Threading.Thread.Sleep(20)
+                       Loop
+                       Assert.Equal(type, Ui.Server.Users(0)(2))
+                   Next
+                   Ui.SelectRow(list, "hanako")
+                   Ui.Press(list, Keys.Enter)
+                   Assert.Equal("持っている", list.Items(1).SubItems(2).Text)
+               End Sub)
+    End Sub
 End Class

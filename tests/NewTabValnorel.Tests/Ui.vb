@@ -71,7 +71,7 @@ Friend Module Ui
 
     ''' <summary>
     ''' Runs action on the forms' thread. Every message box that it opens is closed and its text
-    ''' returned; each other dialog that it opens is handed once to onDialog, which must close it.
+    ''' returned; each other dialog that it opens is handed to onDialog each time it shows, and must be closed there.
     ''' </summary>
     Public Function Run(action As Action, Optional onDialog As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
@@ -81,6 +81,7 @@ Friend Module Ui
                      Dim seen As New HashSet(Of Form)
                      Dim timer As New Timer With {.Interval = 50}
                      AddHandler timer.Tick, Sub()
+                                                seen.RemoveWhere(Function(f) Not f.Visible)
                                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                                     If Not f.Visible OrElse Not seen.Add(f) Then Continue For
                                                     If f.GetType().Name = "MessageBoxForm" Then
@@ -90,7 +91,10 @@ Friend Module Ui
                                                         f.Close()
                                                     ElseIf f.Modal Then
                                                         ' Posted, so that this tick ends and the timer goes on in the dialogs it opens.
-                                                        f.BeginInvoke(onDialog, f)
+                                                        f.BeginInvoke(Sub()
+                                                                          onDialog(f)
+                                                                          seen.Remove(f)
+                                                                      End Sub)
                                                     End If
                                                 Next
                                             End Sub
