@@ -223,4 +223,95 @@ Public Class MainWindowTests
                    Assert.Equal("持っている", list.Items(1).SubItems(2).Text)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ChatSendsWithTagsPrivatelyAndFilters()
+        Dim w = Ui.Start()
+        Dim chat = Ui.AppFile("datas", "chat.html")
+        SyncLock Ui.Server.Posts
+            Ui.Server.Chats.AddRange({"hanako%TO%jiro/秘密/2026年12月16日1:00/", "hanako%THE%hide/見せない/2026年12月16日1:01/", "jiro%THE%public/お知らせ/2026年12月16日1:02/"})
+        End SyncLock
+        Dim texts = Ui.Run(Sub()
+                               w.NewTab1.Button3.PerformClick()
+                               Assert.True(w.TextBox1.Visible)
+                               Assert.EndsWith("chat.html", w.WebView21.Source.LocalPath)
+                               w.TextBox1.Text = "a/b"
+                               w.Button1.PerformClick()
+                               w.TextBox1.Text = "<b>やあ #挨拶 #test"
+                               w.ToolStripTextBox1.Text = "hanako"
+                               w.Button1.PerformClick()
+                               w.ToolStripTextBox1.Text = ""
+                               Assert.StartsWith("taro%TO%hanako/<b>やあ  /", Ui.Server.Chats.Last())
+                               Assert.EndsWith("/#挨拶$#test", Ui.Server.Chats.Last())
+                               Assert.Contains("<div class=""yourmsg PrivateColor"">&lt;b&gt;", IO.File.ReadAllText(chat))
+                               Dim html = Net.WebUtility.HtmlDecode(IO.File.ReadAllText(chat))
+                               Assert.Contains("#挨拶 #test", html)
+                               Assert.Contains("This message is hideen.", html)
+                               Assert.Contains("<div class=""yourmsg SpecialColor"">お知らせ</div>", html)
+                               Assert.Contains("<div class=""yourmsg PrivateColor""><b>やあ  </div>", html)
+                               Assert.DoesNotContain("秘密", html)
+                               Data.USER_NAME = "jiro"
+                               w.最新の情報に更新ToolStripMenuItem.PerformClick()
+                               html = Net.WebUtility.HtmlDecode(IO.File.ReadAllText(chat))
+                               Assert.Contains("秘密", html)
+                               Assert.DoesNotContain("やあ", html)
+                               w.ToolStripTextBox2.Text = "#test"
+                               w.最新の情報に更新ToolStripMenuItem.PerformClick()
+                               w.ToolStripTextBox2.Text = ""
+                               Assert.DoesNotContain("お知らせ", Net.WebUtility.HtmlDecode(IO.File.ReadAllText(chat)))
+                           End Sub)
+        Assert.Equal({"メッセージに「/」を含めないでください。"}, texts)
+    End Sub
+
+    <Fact>
+    Public Sub LogoutAndIconChange()
+        Dim w = Ui.Start()
+        Dim icon = Ui.AppFile("download", "icon.png")
+        Using b As New Bitmap(64, 48)
+            b.SetPixel(0, 0, Color.Red)
+            b.Save(icon, Imaging.ImageFormat.Png)
+        End Using
+        Dim texts = Ui.Run(Sub()
+                               w.アイコン変更ToolStripMenuItem.PerformClick()
+                               Assert.Equal(New Size(32, 32), w.PictureBox1.BackgroundImage.Size)
+                               Using saved As New Bitmap(Ui.AppFile("datas", "user.png"))
+                                   Assert.Equal(New Size(32, 32), saved.Size)
+                                   Assert.NotEqual(0, saved.GetPixel(0, 0).A)
+                               End Using
+                               w.ログアウトToolStripMenuItem.PerformClick()
+                               Assert.False(Data.USER_ENABLED)
+                               Assert.Equal(New Size(1, 1), w.PictureBox1.BackgroundImage.Size)
+                               w.アイコン変更ToolStripMenuItem.PerformClick()
+                           End Sub, Sub(f) Ui.ChooseFile(w.OpenFileDialog1, icon))
+        Assert.Equal({"この操作を行うにはログインをしてください。"}, texts)
+    End Sub
+
+    <Fact>
+    Public Sub AreasComeToTheFrontAndFormsScale()
+        Dim w = Ui.Start()
+        Ui.Run(Sub()
+                   w.WEBエリアへ移動ToolStripMenuItem.PerformClick()
+                   Assert.Equal(0, w.Controls.GetChildIndex(w.WebView21))
+                   w.ToolStripMenuItem1.PerformClick()
+                   Assert.Equal(0, w.Controls.GetChildIndex(w.NewTab1))
+                   Dim size = w.Size, tab = w.NewTab1.Size, list = w.NewTab1.ListView2.Size
+                   w.Size = New Size(size.Width * 2, size.Height)
+                   Assert.Equal(tab.Width * 2, w.NewTab1.Width, 1)
+                   Assert.Equal(list.Width * 2, w.NewTab1.ListView2.Width, 1)
+                   w.Size = size
+                   Assert.Equal(tab, w.NewTab1.Size)
+               End Sub)
+        Dim comment As Size
+        Ui.Run(Sub()
+                   Ui.SelectRow(w.NewTab1.ListView2, "NewTabWeb.com")
+                   w.NewTab1.コメントCToolStripMenuItem.PerformClick()
+               End Sub, Sub(f)
+                            Dim c = CType(f, Comment)
+                            comment = c.ListView1.Size
+                            c.Size = New Size(c.Width, c.Height * 2)
+                            comment = New Size(comment.Width, comment.Height * 2) - c.ListView1.Size
+                            c.Close()
+                        End Sub)
+        Assert.InRange(Math.Abs(comment.Height), 0, 1)
+    End Sub
 End Class
