@@ -7,11 +7,16 @@ Namespace Global.Microsoft.Web.WebView2.WinForms
         Inherits Control
         Implements System.ComponentModel.ISupportInitialize
 
-        Private ReadOnly View As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill}
+        Private ReadOnly View As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both}
         Private SourceUri As Uri
 
         Public Sub New()
             Controls.Add(View)
+        End Sub
+
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            View.Size = ClientSize
         End Sub
 
         Public Property AllowExternalDrop As Boolean
