@@ -81,18 +81,26 @@ Friend Module Ui
                      Dim seen As New HashSet(Of Form)
                      Dim timer As New Timer With {.Interval = 50}
                      AddHandler timer.Tick, Sub()
-                                                seen.RemoveWhere(Function(f) Not f.Visible)
+                                                seen.RemoveWhere(Function(f) Not f.Visible AndAlso f.GetType().Name <> "MessageBoxForm")
                                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                                    If Not f.Visible OrElse Not seen.Add(f) Then Continue For
                                                     If f.GetType().Name = "MessageBoxForm" Then
-                                                        texts.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                                        ' Closed at every tick until it is gone: a close while it is still opening may not take.
+                                                        If seen.Add(f) Then texts.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                                                         f.Close()
-                                                    ElseIf f.Modal AndAlso onDialog Is Nothing Then
+                                                        Continue For
+                                                    End If
+                                                    If Not f.Visible OrElse Not seen.Add(f) Then Continue For
+                                                    If f.Modal AndAlso onDialog Is Nothing Then
                                                         f.Close()
                                                     ElseIf f.Modal Then
                                                         ' Posted, so that this tick ends and the timer goes on in the dialogs it opens.
                                                         f.BeginInvoke(Sub()
-                                                                          onDialog(f)
+                                                                          Try
+                                                                              onDialog(f)
+                                                                          Catch ex As Exception
+                                                                              failure = ExceptionDispatchInfo.Capture(ex)
+                                                                              f.Close()
+                                                                          End Try
                                                                           seen.Remove(f)
                                                                       End Sub)
                                                     End If
@@ -102,7 +110,7 @@ Friend Module Ui
                      Try
                          action()
                      Catch ex As Exception
-                         failure = ExceptionDispatchInfo.Capture(ex)
+                         If failure Is Nothing Then failure = ExceptionDispatchInfo.Capture(ex)
                      Finally
                          timer.Dispose()
                          done.Set()
