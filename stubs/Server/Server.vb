@@ -28,7 +28,6 @@ Public Class Server
     Public ReadOnly Chats As New List(Of String)
     Public ReadOnly Reports As New List(Of String)
     Private ReadOnly Folder As String
-    Private ReadOnly Lock As New Object
     Private Listener As TcpListener
 
     Public Shared Sub Main(args As String())
@@ -141,7 +140,7 @@ Public Class Server
                         answer = If(chunk.Length = n, "OK", "MORE")
                     Case Else
                         Dim zip As Byte() = Nothing
-                        SyncLock Lock
+                        SyncLock Posts ' guards all the server's state
                             answer = Handle(f, ns, upload, data, zip)
                         End SyncLock
                         If zip IsNot Nothing AndAlso Not Send(ns, zip) Then Exit Do
