@@ -6,6 +6,7 @@ Imports System.Runtime.ExceptionServices
 ''' </summary>
 Friend Module Ui
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly FormsThread As Threading.Thread = StartFormsThread()
     Public ReadOnly Server As NewTabServer.Server = StartServer()
     Private Started As Boolean
 
@@ -25,6 +26,11 @@ Friend Module Ui
         Next
         Dim s As New NewTabServer.Server(port, Data.Ver)
         s.Start()
+        Return s
+    End Function
+
+    ''' <summary>The one thread on which Run runs the forms' work, in turn.</summary>
+    Private Function StartFormsThread() As Threading.Thread
         Dim t As New Threading.Thread(Sub()
                                           Do
                                               Work.Take()()
@@ -32,7 +38,7 @@ Friend Module Ui
                                       End Sub) With {.IsBackground = True}
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.Start()
-        Return s
+        Return t
     End Function
 
     ''' <summary>A file beside the exe, as AppPath() & "\datas\..." names it.</summary>
