@@ -86,7 +86,11 @@ Public Class NewTab
             StartWindow.WebView21.BringToFront()
         Else
             MsgBox("ファイルの入っているフォルダを開きます。", MsgBoxStyle.Information)
-            System.Diagnostics.Process.Start(Data.AppPath & "\download-directory\" & File)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                System.Diagnostics.Process.Start("xdg-open", """" & IO.Path.GetFullPath(Data.AppPath & "\download-directory\" & File) & """")
+            Else
+                System.Diagnostics.Process.Start(Data.AppPath & "\download-directory\" & File)
+            End If
         End If
         '要素を戻す
         StartWindow.TextBox1.Visible = False

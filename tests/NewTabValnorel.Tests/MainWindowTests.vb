@@ -72,6 +72,32 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub OpenUnpacksAFilePostAndOpensItsFolder()
+        ' xdg-open hands a folder to the default application of inode/directory: here one that notes the path.
+        Dim home = IO.Path.Combine(IO.Path.GetTempPath(), "xdg-" & Guid.NewGuid().ToString("N"))
+        Dim opened = IO.Path.Combine(home, "opened")
+        IO.Directory.CreateDirectory(IO.Path.Combine(home, "applications"))
+        IO.File.WriteAllText(IO.Path.Combine(home, "mimeapps.list"), "[Default Applications]" & vbLf & "inode/directory=record.desktop" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(home, "record.sh"), "echo ""$1"" > """ & opened & """" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(home, "applications", "record.desktop"),
+                             "[Desktop Entry]" & vbLf & "Type=Application" & vbLf & "Name=record" & vbLf & "Exec=sh " & IO.Path.Combine(home, "record.sh") & " %f" & vbLf)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", home)
+        Dim w = Ui.Start()
+        Dim texts = Ui.Run(Sub()
+                               Ui.SelectRow(w.NewTab1.ListView2, "サンプルファイル")
+                               w.NewTab1.表示OToolStripMenuItem.PerformClick()
+                           End Sub)
+        Assert.Equal({"ファイルの入っているフォルダを開きます。"}, texts)
+        Assert.True(IO.File.Exists(Ui.AppFile("download-directory", "サンプルファイル", "memo.txt")))
+        Dim waited = Stopwatch.StartNew()
+        Do Until IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened).EndsWith(vbLf) OrElse waited.Elapsed.TotalSeconds > 20
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.Equal(Ui.AppFile("download-directory", "サンプルファイル") & vbLf, IO.File.ReadAllText(opened))
+    End Sub
+
+    <Fact>
     Public Sub FavouritesTakeWebPostsOnlyAndOpenThem()
         Dim w = Ui.Start()
         IO.File.WriteAllText(Ui.AppFile("datas", "favorite.ini"), "[FAVORITE]" & vbCrLf & "PAGE=[]" & vbCrLf)
@@ -170,6 +196,7 @@ Public Class MainWindowTests
         Dim texts = Ui.Run(Sub() w.NewTab1.Button1.PerformClick(), Sub(f)
                                                                        If TypeOf f Is Upload Then
                                                                            up = f
+                                                                           up.OpenFileDialog1.InitialDirectory = Ui.AppFile("download")
                                                                            For Each zip In {big, file, web}
                                                                                up.Button1.PerformClick()
                                                                                types.Add(up.TextBox5.Text)
@@ -272,6 +299,7 @@ Public Class MainWindowTests
             b.Save(icon, Imaging.ImageFormat.Png)
         End Using
         Dim texts = Ui.Run(Sub()
+                               w.OpenFileDialog1.InitialDirectory = Ui.AppFile("download")
                                w.アイコン変更ToolStripMenuItem.PerformClick()
                                Assert.Equal(New Size(32, 32), w.PictureBox1.BackgroundImage.Size)
                                Using saved As New Bitmap(Ui.AppFile("datas", "user.png"))

@@ -57,7 +57,11 @@ Friend Module Ui
         list.Items.Cast(Of ListViewItem).First(Function(i) i.Text = text).Selected = True
     End Sub
 
-    ''' <summary>Answers the shown file dialog of dialog with path, as a person picking it does.</summary>
+    ''' <summary>
+    ''' Answers the shown file dialog of dialog with path, as a person picking it does. Give the dialog its InitialDirectory
+    ''' before it shows: Mono's opens otherwise in the folder that ~/.mono/mwf_config remembers, or in ~/Desktop where that
+    ''' folder is gone, and refuses every name while its folder is missing.
+    ''' </summary>
     Public Sub ChooseFile(dialog As OpenFileDialog, path As String)
         Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
         CType(field("fileNameComboBox"), ComboBox).Text = path
