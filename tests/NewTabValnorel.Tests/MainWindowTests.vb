@@ -196,7 +196,7 @@ Public Class MainWindowTests
         Dim texts = Ui.Run(Sub() w.NewTab1.Button1.PerformClick(), Sub(f)
                                                                        If TypeOf f Is Upload Then
                                                                            up = f
-                                                                           up.OpenFileDialog1.InitialDirectory = Ui.AppFile("download")
+                                                                           up.OpenFileDialog1.InitialDirectory = Ui.AppFile("update")
                                                                            For Each zip In {big, file, web}
                                                                                up.Button1.PerformClick()
                                                                                types.Add(up.TextBox5.Text)
@@ -299,7 +299,7 @@ Public Class MainWindowTests
             b.Save(icon, Imaging.ImageFormat.Png)
         End Using
         Dim texts = Ui.Run(Sub()
-                               w.OpenFileDialog1.InitialDirectory = Ui.AppFile("download")
+                               w.OpenFileDialog1.InitialDirectory = Ui.AppFile("update")
                                w.アイコン変更ToolStripMenuItem.PerformClick()
                                Assert.Equal(New Size(32, 32), w.PictureBox1.BackgroundImage.Size)
                                Using saved As New Bitmap(Ui.AppFile("datas", "user.png"))

@@ -58,9 +58,10 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Answers the shown file dialog of dialog with path, as a person picking it does. Give the dialog its InitialDirectory
-    ''' before it shows: Mono's opens otherwise in the folder that ~/.mono/mwf_config remembers, or in ~/Desktop where that
-    ''' folder is gone, and refuses every name while its folder is missing.
+    ''' Answers the shown file dialog of dialog with path, as a person picking it does. Give the dialog an InitialDirectory
+    ''' without pictures (the update folder) before it shows: Mono's opens otherwise in the folder that ~/.mono/mwf_config
+    ''' remembers, or in ~/Desktop where that folder is gone, and refuses every name while its folder is missing; and where
+    ''' it shows pictures, a click before their thumbnails are made deadlocks.
     ''' </summary>
     Public Sub ChooseFile(dialog As OpenFileDialog, path As String)
         Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
