@@ -85,10 +85,7 @@ int GetPrivateProfileString(const char *app, const char *key, const char *def, c
     const char *v = def ? def : "", *ve = v + strlen(v);
     char *text = (app && key && file) ? read_all(file) : NULL;
     const char *sec, *le;
-    if (text && !find(text, app, key, &sec, &le, &v, &ve)) {
-        v = def ? def : "";
-        ve = v + strlen(v);
-    }
+    if (text) find(text, app, key, &sec, &le, &v, &ve);   /* v, ve stay the default unless found */
     int n = (int)(ve - v);
     if (n > size - 1) n = size - 1;
     memcpy(buf, v, n);
@@ -99,6 +96,7 @@ int GetPrivateProfileString(const char *app, const char *key, const char *def, c
 
 int WritePrivateProfileString(const char *app, const char *key, const char *value, const char *file) {
     if (!app || !key || !file) return 0;
+    if (!value) value = "";
     char *text = read_all(file);
     if (!text) text = strdup("");
     const char *sec, *le, *v, *ve;
@@ -109,17 +107,17 @@ int WritePrivateProfileString(const char *app, const char *key, const char *valu
     if (!f) { free(text); return 0; }
     if (line) {                         /* the key is there: its line is written anew */
         fwrite(text, 1, line - text, f);
-        fprintf(f, "%s=%s%s", key, value ? value : "", *le ? "\r" : "");
+        fprintf(f, "%s=%s%s", key, value, *le ? "\r" : "");
         fputs(le, f);
     } else if (sec) {                   /* the section is there: the key goes at its end */
         fwrite(text, 1, sec - text, f);
-        fprintf(f, "%s%s=%s\r\n", *sec ? "\n" : "\r\n", key, value ? value : "");
+        fprintf(f, "%s%s=%s\r\n", *sec ? "\n" : "\r\n", key, value);
         if (*sec) fputs(sec + 1, f);
     } else {                            /* a new section at the end of the file */
         size_t n = strlen(text);
         fputs(text, f);
         if (n && text[n - 1] != '\n') fputs("\r\n", f);
-        fprintf(f, "[%s]\r\n%s=%s\r\n", app, key, value ? value : "");
+        fprintf(f, "[%s]\r\n%s=%s\r\n", app, key, value);
     }
     fclose(f);
     free(text);
