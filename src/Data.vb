@@ -313,6 +313,8 @@ Public Class Online
         Do
             Application.DoEvents()
             Dim c As String = Take()
+            ' An empty message or a closed socket means the server has gone: the transfer ends.
+            If c = "" OrElse Not Socket.Connected Then Exit Do
             Dim m As String() = c.Split("/")
             ' Server protocol: "BYTE/SEND/<n>" announces an n-byte chunk, and "BYTE/FINISH" ends
             ' the transfer. Messages not starting with "BYTE" are ignored.
@@ -326,13 +328,15 @@ Public Class Online
                     Do
                         Dim b As Byte() = GetByte()
                         ' A chunk is accepted only when exactly the announced count arrived.
-                        ' Otherwise "MORE" asks the server to send it again.
+                        ' Otherwise "MORE" asks the server to send it again, unless nothing came
+                        ' because the server has gone.
                         If b.Length = i Then
                             Result.AddRange(b)
                             UploadInfo.Label1.Text = CStr(Result.Count) & "バイト取得しました。"
                             Send("OK")
                             Exit Do
                         Else
+                            If b.Length = 0 Then Exit Do
                             UploadInfo.Label1.Text = "再取得中です。。。"
                             Send("MORE")
                         End If
@@ -546,11 +550,13 @@ Public Class OnlineFiles
 
         Socket = New Net.Sockets.Socket(Net.IPAddress.Parse(ip).AddressFamily, Net.Sockets.SocketType.Stream, Net.Sockets.ProtocolType.Tcp)
         Dim connectTask As Task = Socket.ConnectAsync(remoteEP)
-        ' If the connection is not made within 5 seconds, this throws WSAETIMEDOUT (10060) as a
-        ' SocketException.
+        ' If the connection is not made within 5 seconds, this closes the socket and throws
+        ' WSAETIMEDOUT (10060) as a SocketException; a refused connection throws its own.
         If Task.WhenAny(connectTask, Task.Delay(5000)).Result IsNot connectTask Then
+            Socket.Close()
             Throw New Net.Sockets.SocketException(10060)
         End If
+        connectTask.GetAwaiter().GetResult()
 
     End Sub
     Public Sub TcpClientToSocket(ByVal tcp As Net.Sockets.TcpClient)
@@ -558,7 +564,7 @@ Public Class OnlineFiles
     End Sub
     Public Socket As Net.Sockets.Socket
     Public allDone As Threading.ManualResetEvent
-    Private Shared sendDone As New System.Threading.ManualResetEvent(False)
+    Private sendDone As New System.Threading.ManualResetEvent(False)
     Public path As String
     Public Sub Upload(ByVal filepath As String)
 
@@ -568,6 +574,7 @@ Public Class OnlineFiles
         '最後に区切り文字列を足す
         Dim postfix As Byte() = System.Text.Encoding.UTF8.GetBytes("<EOL>")
         '非同期的にファイルを送信する
+        sendDone.Reset()
         Socket.BeginSendFile(filepath, fnsend, postfix, Net.Sockets.TransmitFileOptions.UseDefaultWorkerThread, AddressOf SendFileCallback, Socket)
         'コールバックメソッドで通信が終了するまで待機
         sendDone.WaitOne()
@@ -584,10 +591,11 @@ Public Class OnlineFiles
             '通信を終了する
             s.EndSendFile(ar)
             Diagnostics.Debug.WriteLine("送信完了")
-            'すべて送信された
-            sendDone.Set()
         Catch ex As Exception
             Diagnostics.Debug.WriteLine(ex.ToString())
+        Finally
+            '送信が終わった(失敗も含む)
+            sendDone.Set()
         End Try
     End Sub
 
@@ -601,14 +609,14 @@ Public Class OnlineFiles
                     Dim bufSize As Int32
                     Do
                         bufSize = ns.Read(bufByte, 0, bufByte.Length)
-                        '終了
+                        '送信側が閉じたら終了
                         If bufSize = 0 Then
-                            Return False
+                            Exit Do
                         End If
                         '受信したデータを蓄積する
                         ms.WriteAsync(bufByte, 0, bufSize)
                         'すべて受信し終えるまでループ
-                    Loop While ns.DataAvailable
+                    Loop
                     Dim resMsg As Byte() = ms.GetBuffer
                     Diagnostics.Debug.WriteLine("データの受信完了")
                     ''''''''''''''''''''''''''''''''''''''''''付け替え
@@ -698,6 +706,7 @@ Public Class OnlineFiles
             End Using
         Catch ex As Exception
             Diagnostics.Debug.WriteLine(ex.Message)
+            Throw
         End Try
     End Sub
 

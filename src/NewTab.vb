@@ -282,7 +282,7 @@ Public Class NewTab
         Data.Tab.Clear()
 
         If Data.USER_ENABLED Then
-            Dim ts As String() = tabText.Split(vbLf)
+            Dim ts As String() = tabText.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
             For i = 0 To ts.Count - 1
                 Dim t As String() = ts(i).Split("/")
                 Dim td As New TabData
@@ -298,7 +298,7 @@ Public Class NewTab
             Next
         End If
 
-        Dim s As String() = webText.Split(vbLf)
+        Dim s As String() = webText.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
         For i = 0 To s.Count - 1
             Dim t As String() = s(i).Split("/")
             Dim l As New ListViewItem(t(1))
@@ -348,6 +348,7 @@ Public Class NewTab
         Else
             MsgBox("グッドは何回もつけれません。", MsgBoxStyle.Exclamation)
         End If
+        oc.Close()
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click

@@ -134,6 +134,10 @@ Public Class StartWindow
             MsgBox("メッセージに「/」を含めないでください。", MsgBoxStyle.Critical)
             Return
         End If
+        If ToolStripTextBox1.Text.IndexOf("/") <> -1 Then
+            MsgBox("宛先に「/」を含めないでください。", MsgBoxStyle.Critical)
+            Return
+        End If
         Dim ol As Online = New Online(ONLINE_DATA_IP, SLport)
         Dim toName As String
         Select Case ToolStripTextBox1.Text
@@ -156,6 +160,7 @@ Public Class StartWindow
         ol.Take(-1)
         ol.Send("CHAT/ALL")
         Dim ms As String = ol.Take(-1)
+        ol.Close()
         StrToHTML(ms)
         TextBox1.Text = ""
     End Sub
@@ -164,6 +169,7 @@ Public Class StartWindow
         Dim o As Online = New Online(ONLINE_DATA_IP, SLport)
         o.Send("CHAT/ALL")
         Dim ms As String = o.Take(-1)
+        o.Close()
         StrToHTML(ms)
     End Sub
 

@@ -26,8 +26,15 @@ Public Class Upload
     Private Sub FileCheck()
 
 
-        ' A file that is not a valid zip makes OpenRead throw before the size check runs.
-        Dim zip As ZipArchive = ZipFile.OpenRead(TextBox1.Text)
+        ' A file that is not a valid zip is refused before the size check runs, and its path is cleared.
+        Dim zip As ZipArchive
+        Try
+            zip = ZipFile.OpenRead(TextBox1.Text)
+        Catch ex As IO.InvalidDataException
+            MsgBox("ZIPファイルを選択してください。", MsgBoxStyle.Critical)
+            TextBox1.Text = ""
+            Exit Sub
+        End Try
         Dim fi As New IO.FileInfo(TextBox1.Text)
 
         ' The limit is 100 * 1024 = 102400 bytes, and a file of exactly that size is also
@@ -48,6 +55,7 @@ Public Class Upload
             End If
 
         End If
+        zip.Dispose()
 
     End Sub
 
@@ -59,6 +67,11 @@ Public Class Upload
         ' form opened.
         s = Now.ToString().Split({"/"c, ":"c, " "c})
         TextBox4.Text = s(0) & "年" & s(1) & "月" & s(2) & "日" & s(3) & ":" & s(4)
+
+        If TextBox1.Text.Length = 0 Then
+            MsgBox("ZIPファイルを選択してください。")
+            Exit Sub
+        End If
 
         ' This matches the exact text FileCheck writes, so changing that message in one place
         ' alone lets oversized files through.
@@ -109,6 +122,11 @@ Public Class Upload
 
         If TextBox3.Text.IndexOf(ControlChars.Quote) <> -1 Then
             MsgBox("詳細に「""」を含めないでください。")
+            Exit Sub
+        End If
+
+        If TextBox3.Text.IndexOf("/") <> -1 Then
+            MsgBox("詳細に「/」を含めないでください。")
             Exit Sub
         End If
 

@@ -164,7 +164,7 @@ Public Class Server
                     If u IsNot Nothing Then u(2) = f(3)
                     Return ""
                 End If
-                Return String.Join(vbLf, Users.Select(Function(u, i) u(0) & "/" & (i + 1) & "/" & u(2)))
+                Return If(Users.Count = 0, vbLf, String.Join(vbLf, Users.Select(Function(u, i) u(0) & "/" & (i + 1) & "/" & u(2))))
             Case "CHAT"
                 If f(1) = "SEND" Then
                     Chats.Add(String.Join("/", f(2), f(3), f(4), f(5)))
@@ -174,7 +174,7 @@ Public Class Server
             Case "COMMENT"
                 Select Case f(1)
                     Case "LIST"
-                        Return String.Join(vbLf, Posts.Select(Function(p) p.Line()))
+                        Return If(Posts.Count = 0, vbLf, String.Join(vbLf, Posts.Select(Function(p) p.Line())))
                     Case "ALL"
                         If post Is Nothing Then Return "/その投稿はありません。/"
                         Return String.Join(vbLf, {post.Poster & "/" & post.Detail & "/" & post.Time}.Concat(post.Comments))

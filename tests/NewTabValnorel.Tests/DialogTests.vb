@@ -35,12 +35,34 @@ Public Class DialogTests
         Using peer = listener.AcceptTcpClient()
             Dim b = System.Text.Encoding.UTF8.GetBytes("../outside.txt<EOL>x<EOL>")
             peer.GetStream().Write(b, 0, b.Length)
-            Dim files As New OnlineFiles With {.path = Ui.AppFile("update")}
-            files.TcpClientToSocket(client)
-            files.Download()
         End Using
+        Dim files As New OnlineFiles With {.path = Ui.AppFile("update")}
+        files.TcpClientToSocket(client)
+        Assert.False(files.Download())
         listener.Stop()
         Assert.False(IO.File.Exists(Ui.AppFile("outside.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub OnlineFilesTakeAFileInBurstsAndThrowWhenRefused()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        ' A file that comes in two bursts is taken whole.
+        Dim files As New OnlineFiles With {.path = Ui.AppFile("update")}
+        files.TcpClientToSocket(New Net.Sockets.TcpClient("localhost", port))
+        Dim taken = Task.Run(Function() files.Download())
+        Using peer = listener.AcceptTcpClient()
+            For Each part In {"bursts.txt<EOL>first ", "second<EOL>"}
+                Dim b = System.Text.Encoding.UTF8.GetBytes(part)
+                peer.GetStream().Write(b, 0, b.Length)
+                Threading.Thread.Sleep(300)
+            Next
+        End Using
+        Assert.True(taken.Result)
+        Assert.Equal("first second", IO.File.ReadAllText(Ui.AppFile("update", "bursts.txt")))
+        listener.Stop()
+        Assert.Throws(Of Net.Sockets.SocketException)(Sub() Call New OnlineFiles().ConnectSocket("127.0.0.1", port))
     End Sub
 
     <Fact>

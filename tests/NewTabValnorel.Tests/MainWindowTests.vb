@@ -20,6 +20,17 @@ Public Class MainWindowTests
                    Dim row = w.NewTab1.ListView2.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "サンプルファイル")
                    Assert.Equal({"サンプルファイル", "メモを一つ入れたファイルです。", "hanako", "2026年12月10日9:30", "ファイル"},
                                 row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(5).Select(Function(s) s.Text))
+                   Dim posts = Ui.Server.Posts.ToList(), users = Ui.Server.Users.ToList()
+                   Ui.Server.Posts.Clear()
+                   Ui.Server.Users.Clear()
+                   Try
+                       w.NewTab1.Button2.PerformClick()
+                   Finally
+                       Ui.Server.Posts.AddRange(posts)
+                       Ui.Server.Users.AddRange(users)
+                   End Try
+                   Assert.Empty(w.NewTab1.ListView1.Items)
+                   Assert.Empty(w.NewTab1.ListView2.Items)
                    Data.USER_ENABLED = False
                    w.NewTab1.Button2.PerformClick()
                    Assert.Empty(w.NewTab1.ListView1.Items)
@@ -190,36 +201,37 @@ Public Class MainWindowTests
     Public Sub UploadChecksTheZipAndPostsIt()
         Dim w = Ui.Start()
         IO.File.Delete(Ui.AppFile("datas", "upload.log"))
-        Dim web = MakeZip("UploadWeb", 10, "index.html"), big = MakeZip("UploadBig", 102400, "a.bin"), file = MakeZip("UploadFile", 10, "sub/index.html")
+        Dim web = MakeZip("UploadWeb", 10, "index.html"), big = MakeZip("UploadBig", 102400, "a.bin"), file = MakeZip("UploadFile", 10, "sub/index.html"), text = Ui.AppFile("download", "UploadText.txt")
+        IO.File.WriteAllText(text, "ZIPではありません")
         Dim types As New List(Of String)
         Dim up As Upload = Nothing
         Dim texts = Ui.Run(Sub() w.NewTab1.Button1.PerformClick(), Sub(f)
                                                                        If TypeOf f Is Upload Then
                                                                            up = f
                                                                            up.OpenFileDialog1.InitialDirectory = Ui.AppFile("update")
-                                                                           For Each zip In {big, file, web}
+                                                                           For Each zip In {text, big, file, web}
                                                                                up.Button1.PerformClick()
                                                                                types.Add(up.TextBox5.Text)
-                                                                               If zip Is big Then up.Button2.PerformClick()
+                                                                               If zip Is big OrElse zip Is text Then up.Button2.PerformClick()
                                                                            Next
                                                                            For Each title In {"a,b", "a]", "a[", "a""b", ""}
                                                                                up.TextBox2.Text = title
                                                                                up.Button2.PerformClick()
                                                                            Next
                                                                            up.TextBox2.Text = "UploadWeb"
-                                                                           For Each detail In {"a,b", "a]", "a[", "a""b", "", "ページです"}
+                                                                           For Each detail In {"a,b", "a]", "a[", "a""b", "a/b", "", "ページです"}
                                                                                up.TextBox3.Text = detail
                                                                                up.Button2.PerformClick()
                                                                            Next
                                                                        Else
-                                                                           Ui.ChooseFile(up.OpenFileDialog1, {big, file, web}(types.Count))
+                                                                           Ui.ChooseFile(up.OpenFileDialog1, {text, big, file, web}(types.Count))
                                                                        End If
                                                                    End Sub)
-        Assert.Equal({"100KBを超えています。", "ファイル", "WEB"}, types)
-        Assert.Equal({"ファイルサイズが規定サイズを超えています。", "タイトルに「,」を含めないでください。", "タイトルに「]」を含めないでください。",
+        Assert.Equal({"", "100KBを超えています。", "ファイル", "WEB"}, types)
+        Assert.Equal({"ZIPファイルを選択してください。", "ZIPファイルを選択してください。", "ファイルサイズが規定サイズを超えています。", "タイトルに「,」を含めないでください。", "タイトルに「]」を含めないでください。",
                       "タイトルに「[」を含めないでください。", "タイトルに「""」を含めないでください。", "タイトルを空にしないでください。",
                       "詳細に「,」を含めないでください。", "詳細に「]」を含めないでください。", "詳細に「[」を含めないでください。",
-                      "詳細に「""」を含めないでください。", "詳細を空にしないでください。", "アップロード完了!"}, texts)
+                      "詳細に「""」を含めないでください。", "詳細に「/」を含めないでください。", "詳細を空にしないでください。", "アップロード完了!"}, texts)
         Assert.Equal({"UploadWeb/ページです"}, IO.File.ReadAllLines(Ui.AppFile("datas", "upload.log")))
         Assert.Equal(IO.File.ReadAllBytes(web), Ui.Server.Posts.Single(Function(p) p.Title = "UploadWeb").Zip)
         Ui.Run(Sub()

@@ -21,6 +21,35 @@ Public Class OnlineTests
     End Sub
 
     <Fact>
+    Public Sub DownloadEndsWhenTheServerGoes()
+        Ui.Start()
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        ' The server closes after the request, or after announcing a chunk that never comes.
+        For Each reply In {"", "BYTE/SEND/10"}
+            Dim peer = Task.Run(Sub()
+                                    Using c = listener.AcceptTcpClient()
+                                        Dim buf(255) As Byte
+                                        c.GetStream().Read(buf, 0, buf.Length)
+                                        If reply = "" Then Return
+                                        Dim b = System.Text.Encoding.UTF8.GetBytes(reply)
+                                        c.GetStream().Write(b, 0, b.Length)
+                                        c.GetStream().Read(buf, 0, buf.Length)
+                                    End Using
+                                End Sub)
+            Dim run = Task.Run(Sub() Ui.Run(Sub()
+                                                Dim down As New Online("localhost", CType(listener.LocalEndpoint, Net.IPEndPoint).Port)
+                                                down.Send("DOWNLOAD/Gone")
+                                                Assert.Empty(down.Download())
+                                                down.Close()
+                                                Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is UploadInfo)
+                                            End Sub))
+            Assert.True(run.Wait(20000))
+        Next
+        listener.Stop()
+    End Sub
+
+    <Fact>
     Public Sub LoginTakesTheServersPortsOnlyWhenItPasses()
         Ui.Start()
         Ui.Run(Sub()
