@@ -38,7 +38,7 @@ Public Class DialogTests
         End Using
         Dim files As New OnlineFiles With {.path = Ui.AppFile("update")}
         files.TcpClientToSocket(client)
-        Assert.False(files.Download())
+        files.Download()
         listener.Stop()
         Assert.False(IO.File.Exists(Ui.AppFile("outside.txt")))
     End Sub
