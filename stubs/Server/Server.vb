@@ -151,6 +151,11 @@ Public Class Server
         End Using
     End Sub
 
+    ' A list, a line each; a bare line feed for an empty one, as "" would send no answer at all.
+    Private Shared Function Lines(items As IEnumerable(Of String)) As String
+        Return If(items.Any(), String.Join(vbLf, items), vbLf)
+    End Function
+
     ' The answer to one message: "" for none, Nothing to close the connection.
     Private Function Handle(f As String(), ns As NetworkStream, ByRef upload As Post, ByRef data As MemoryStream, ByRef zip As Byte()) As String
         Dim post As Post = Find(If(f(0) = "DOWNLOAD", f(1), f.ElementAtOrDefault(2)))
@@ -164,17 +169,17 @@ Public Class Server
                     If u IsNot Nothing Then u(2) = f(3)
                     Return ""
                 End If
-                Return If(Users.Count = 0, vbLf, String.Join(vbLf, Users.Select(Function(u, i) u(0) & "/" & (i + 1) & "/" & u(2))))
+                Return Lines(Users.Select(Function(u, i) u(0) & "/" & (i + 1) & "/" & u(2)))
             Case "CHAT"
                 If f(1) = "SEND" Then
                     Chats.Add(String.Join("/", f(2), f(3), f(4), f(5)))
                     Return "TRUE"
                 End If
-                Return If(Chats.Count = 0, vbLf, String.Join(vbLf, Chats))
+                Return Lines(Chats)
             Case "COMMENT"
                 Select Case f(1)
                     Case "LIST"
-                        Return If(Posts.Count = 0, vbLf, String.Join(vbLf, Posts.Select(Function(p) p.Line())))
+                        Return Lines(Posts.Select(Function(p) p.Line()))
                     Case "ALL"
                         If post Is Nothing Then Return "/その投稿はありません。/"
                         Return String.Join(vbLf, {post.Poster & "/" & post.Detail & "/" & post.Time}.Concat(post.Comments))
