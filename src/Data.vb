@@ -448,7 +448,7 @@ Public Class Online
 
         '応答の表示
         Select Case type
-            Case 1
+            Case TAKE_TYPE_LOGIN
                 '"TRUE"の場合はログイン成功
                 Dim m As String() = str.Split("/")
                 ' Ports is rebuilt with ONLINE_DATA_PORT first. On success that entry is removed,
@@ -471,7 +471,7 @@ Public Class Online
                 Else
                     Return False
                 End If
-            Case 0
+            Case TAKE_TYPE_MSG
                 '"MsgBuilder"の場合はチャット一覧
                 Return New MsgBuilder(str)
             Case Else

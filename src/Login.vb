@@ -11,7 +11,7 @@ Public Class Login
         End If
         Dim ol As New Online(Data.ONLINE_DATA_IP, Data.ONLINE_DATA_PORT)
         ol.Send("LOGIN/" & TextBox1.Text & "/" & TextBox2.Text)
-        If ol.ns IsNot Nothing AndAlso ol.Take(1) Then
+        If ol.ns IsNot Nothing AndAlso ol.Take(Online.TAKE_TYPE_LOGIN) Then
             Data.USER_ENABLED = True
             Data.USER_NAME = TextBox1.Text
             Data.USER_PASSWORD = TextBox2.Text

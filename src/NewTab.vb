@@ -17,7 +17,7 @@ Public Class NewTab
                     Dim oc As New Online(Data.ONLINE_DATA_IP, Data.SLport)
                     oc.Send("TAB/SEND/" & Data.USER_NAME.Split(" ")(0) & "/1")
                     oc.Close()
-                    Data.Tab(LI.Index).SetType(1)
+                    Data.Tab(LI.Index).SetType(TabType.Place)
                     DrawTab()
                 End If
             Case Keys.Back
@@ -25,7 +25,7 @@ Public Class NewTab
                     Dim oc As New Online(Data.ONLINE_DATA_IP, Data.SLport)
                     oc.Send("TAB/SEND/" & Data.USER_NAME.Split(" ")(0) & "/0")
                     oc.Close()
-                    Data.Tab(LI.Index).SetType(0)
+                    Data.Tab(LI.Index).SetType(TabType.Have)
                     DrawTab()
                 End If
         End Select
@@ -35,7 +35,7 @@ Public Class NewTab
                 Dim oc As New Online(Data.ONLINE_DATA_IP, Data.SLport)
                 oc.Send("TAB/SEND/" & Data.USER_NAME.Split(" ")(0) & "/2")
                 oc.Close()
-                Data.Tab(LI.Index).SetType(2)
+                Data.Tab(LI.Index).SetType(TabType.Take)
                 DrawTab()
             End If
         End If

@@ -24,7 +24,7 @@ Public Class StartWindow
         Dim ol As Online = New Online(ONLINE_DATA_IP, Ports(0))
         If ol.ns IsNot Nothing Then
             ol.Send("LOGIN/" & USER_NAME & "/" & USER_PASSWORD)
-            If ol.Take(1) Then
+            If ol.Take(Online.TAKE_TYPE_LOGIN) Then
                 USER_ENABLED = True
                 USER_IMAGE = New Bitmap(IO.Path.Combine(AppPath(), "datas", "user.png"))
                 PictureBox1.BackgroundImage = USER_IMAGE

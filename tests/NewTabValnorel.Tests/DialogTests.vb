@@ -13,7 +13,7 @@ Public Class DialogTests
                                Data.ONLINE_DATA_PORT = newer.Port
                                Dim ol As New Online("localhost", newer.Port)
                                ol.Send("LOGIN/taro/taro123")
-                               Assert.True(ol.Take(1))
+                               Assert.True(ol.Take(Online.TAKE_TYPE_LOGIN))
                                ol.Close()
                                Data.ONLINE_DATA_PORT = port
                                Data.Ports.Clear()
