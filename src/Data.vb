@@ -69,15 +69,14 @@ Public Module Data
     ''' <remarks>最適化されているので汎用的に使用できるバグの無いモジュール</remarks>
     Public Function SearchBytesSunday(ByVal text As Byte(), ByVal pattern As Byte(), ByVal index As Long) As Long
         Console.WriteLine(text.Length)
-        Dim m As Integer = CInt(pattern.Length)
-        Dim n As Integer = CInt(text.Length)
+        Dim m As Integer = pattern.Length
+        Dim n As Integer = text.Length
         If n < m Then
             Return -1
         End If
         ' From here n is the last start index at which the whole pattern still fits.
         n -= m
-        Dim sundayTable As Dictionary(Of Byte, Integer)
-        sundayTable = MakeSundayTable(pattern)
+        Dim sundayTable As Dictionary(Of Byte, Integer) = MakeSundayTable(pattern)
         Dim offset As Long = 0
         While index <= n
             offset = m
@@ -115,14 +114,14 @@ Public Module Data
     ''' <returns>一致しない文字までのオフセットの対応表</returns>
     Private Function MakeSundayTable(ByVal pattern As Byte()) As Dictionary(Of Byte, Integer)
         Dim result As New Dictionary(Of Byte, Integer)
-        Dim count As Integer = CInt(pattern.Length)
+        Dim count As Integer = pattern.Length
         Dim index As Integer = 0
         While count > 0
-            ' The Interlocked calls act as post-increment and post-decrement, so each byte maps to
-            ' (pattern length - its position), and a later repeat overwrites an earlier one. For
-            ' "<EOL>" this gives '<'=5, 'E'=4, 'O'=3, 'L'=2, '>'=1.
-            result(pattern(System.Math.Min(System.Threading.Interlocked.Increment(index), index - 1))) =
-            System.Math.Max(System.Threading.Interlocked.Decrement(count), count + 1)
+            ' Each byte maps to (pattern length - its position), and a later repeat overwrites an
+            ' earlier one. For "<EOL>" this gives '<'=5, 'E'=4, 'O'=3, 'L'=2, '>'=1.
+            result(pattern(index)) = count
+            index += 1
+            count -= 1
         End While
         Return result
     End Function
