@@ -245,19 +245,19 @@ Public Class MsgBuilder
     Public Name As String()
     Public Msg As String()
     Public Sub New(ByVal str As String)
-        Dim x As String() = str.Split(ControlChars.Cr)
-        Dim y As List(Of String) = New List(Of String)
-        Dim o As List(Of String) = New List(Of String)
+        Dim lines As String() = str.Split(ControlChars.Cr)
+        Dim names As List(Of String) = New List(Of String)
+        Dim msgs As List(Of String) = New List(Of String)
 
-        For a = 0 To x.Count - 1
+        For a = 0 To lines.Count - 1
             ' Each line must be "name/message". A line without "/" throws, and anything after a
             ' second "/" is dropped.
-            Dim z As String() = x(a).Split("/"c)
-            y.Add(z(0))
-            o.Add(z(1))
+            Dim parts As String() = lines(a).Split("/"c)
+            names.Add(parts(0))
+            msgs.Add(parts(1))
         Next
-        Name = y.ToArray
-        Msg = o.ToArray
+        Name = names.ToArray
+        Msg = msgs.ToArray
     End Sub
 End Class
 
@@ -371,32 +371,32 @@ Public Class Online
         UploadInfo.Show()
 
         Try
-            Dim numlist As New List(Of Integer)
-            Dim ten As Double = Int((byt.Count - 1) / 1000)
-            For a = 1 To ten Step 1
-                numlist.Add(1000)
+            Dim chunkSizes As New List(Of Integer)
+            Dim fullChunks As Double = Int((byt.Count - 1) / 1000)
+            For a = 1 To fullChunks Step 1
+                chunkSizes.Add(1000)
             Next
             ' Chunks are all 1000 bytes except the last, which holds the remainder. 2500 bytes
             ' gives 1000, 1000, 500, and 2000 bytes gives 1000, 1000. An empty array sends a
             ' single zero-length chunk.
-            numlist.Add((byt.Length - 1) Mod 1000 + 1)
+            chunkSizes.Add((byt.Length - 1) Mod 1000 + 1)
             Dim count As Long = 0
-            For i = 0 To numlist.Count - 1
+            For i = 0 To chunkSizes.Count - 1
                 ' Per chunk, the size is announced first and the reply is awaited (its content is
                 ' not checked). The data is then resent until the server answers "OK".
-                Send("BYTE/SEND/" & numlist(i))
+                Send("BYTE/SEND/" & chunkSizes(i))
                 Take()
-                Dim Ary As New List(Of Byte)
-                For a = 0 To numlist(i) - 1
-                    Ary.Add(byt(count))
+                Dim chunk As New List(Of Byte)
+                For a = 0 To chunkSizes(i) - 1
+                    chunk.Add(byt(count))
                     count += 1
                 Next
                 Task.Delay(100).Wait()
-                UploadInfo.Label1.Text = "送信中" & vbCrLf & "バイト:" & count & "/" & byt.Count - 1 & vbCrLf & "回数:" & i + 1 & "/" & numlist.Count
+                UploadInfo.Label1.Text = "送信中" & vbCrLf & "バイト:" & count & "/" & byt.Count - 1 & vbCrLf & "回数:" & i + 1 & "/" & chunkSizes.Count
                 UploadInfo.Label1.ForeColor = Color.Black
                 Do
                     Application.DoEvents()
-                    ns.Write(Ary.ToArray, 0, Ary.ToArray.Length)
+                    ns.Write(chunk.ToArray, 0, chunk.ToArray.Length)
                     If Take() = "OK" Then Exit Do
                     UploadInfo.Label1.Text = "再試行中!"
                     UploadInfo.Label1.ForeColor = Color.Red
@@ -669,14 +669,14 @@ Public Class OnlineFiles
     ''' <param name="dbytes"></param>
     Private Sub SplitByte(ByVal source As Byte(), ByVal findex As Integer, ByVal dindex As Integer, ByRef fbytes As Byte(), ByRef dbytes As Byte())
         'ファイル名とそれ以外に分割する
-        Dim sizearray1 As Integer = findex
-        fbytes = New Byte(sizearray1 - 1) {}
-        Array.Copy(source, 0, fbytes, 0, sizearray1)
+        Dim nameSize As Integer = findex
+        fbytes = New Byte(nameSize - 1) {}
+        Array.Copy(source, 0, fbytes, 0, nameSize)
         ' 5 is the byte length of "<EOL>". For "a.txt<EOL>hi<EOL>", findex=5 and dindex=12, so the
         ' name is bytes 0..4 and the data is 2 bytes starting at 10.
-        Dim sizearray2 As Integer = dindex - findex - 5
-        dbytes = New Byte(sizearray2 - 1) {}
-        Array.Copy(source, findex + 5, dbytes, 0, sizearray2)
+        Dim dataSize As Integer = dindex - findex - 5
+        dbytes = New Byte(dataSize - 1) {}
+        Array.Copy(source, findex + 5, dbytes, 0, dataSize)
     End Sub
 
     ''' <summary>

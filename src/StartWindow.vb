@@ -146,17 +146,17 @@ Public Class StartWindow
             Case Else
                 toName = "%TO%" & ToolStripTextBox1.Text
         End Select
-        Dim hastTag As String = ""
+        Dim hashTag As String = ""
         Dim inText As String = TextBox1.Text
         Dim pattern As String = "#\w+"
         Dim matches As MatchCollection = Regex.Matches(inText, pattern)
         For Each m As Match In matches
             Console.WriteLine(m.Value)
-            hastTag &= m.Value & "$"
+            hashTag &= m.Value & "$"
         Next
-        hastTag = hastTag.TrimEnd("$")
-        Dim meg As String = Regex.Replace(inText, pattern, "")
-        ol.Send("CHAT/SEND/" & USER_NAME & toName & "/" & meg & "/" & DateToStr(Now) & "/" & hastTag & "/MORE2")
+        hashTag = hashTag.TrimEnd("$")
+        Dim message As String = Regex.Replace(inText, pattern, "")
+        ol.Send("CHAT/SEND/" & USER_NAME & toName & "/" & message & "/" & DateToStr(Now) & "/" & hashTag & "/MORE2")
         ol.Take(-1)
         ol.Send("CHAT/ALL")
         Dim ms As String = ol.Take(-1)
