@@ -47,7 +47,7 @@ Public Module Data
     Public Sub ColorInit(ByVal this As Control)
         this.BackColor = COLOR_BACK
         For i = 0 To this.Controls.Count - 1
-            Dim ctrl As Object = this.Controls(i)
+            Dim ctrl As Control = this.Controls(i)
             ' Buttons with empty Text keep their style and back colour but still get the fore
             ' colour. Only direct children are recoloured, not controls nested in panels.
             If TypeOf ctrl Is Button AndAlso CType(this.Controls(i), Button).Text <> "" Then
@@ -55,7 +55,7 @@ Public Module Data
                 this.Controls(i).BackColor = COLOR_BUTTON
             End If
             If TypeOf ctrl Is ListView Then this.Controls(i).BackColor = COLOR_LIST
-            CType(ctrl, Control).ForeColor = COLOR_FORE
+            ctrl.ForeColor = COLOR_FORE
         Next
     End Sub
 
@@ -292,8 +292,7 @@ Public Class Online
 
 
     Public Function Send(ByVal str As String) As Boolean
-        ' Nothing in a Boolean function returns False.
-        If ns Is Nothing Then Return Nothing
+        If ns Is Nothing Then Return False
         Console.WriteLine(str)
         Dim sendBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
         Try

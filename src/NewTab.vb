@@ -43,10 +43,10 @@ Public Class NewTab
 
     Private Sub DrawTab()
         For i = 0 To Data.Tab.Count - 1
-            DirectCast(Me.ListView1.Items(i), ListViewItem).Text = Data.Tab(i).Name
-            DirectCast(Me.ListView1.Items(i), ListViewItem).SubItems(1).Text = Data.Tab(i).Num
-            DirectCast(Me.ListView1.Items(i), ListViewItem).SubItems(2).Text = Data.Tab(i).Type()
-            DirectCast(Me.ListView1.Items(i), ListViewItem).BackColor = Data.Tab(i).Color
+            Me.ListView1.Items(i).Text = Data.Tab(i).Name
+            Me.ListView1.Items(i).SubItems(1).Text = Data.Tab(i).Num
+            Me.ListView1.Items(i).SubItems(2).Text = Data.Tab(i).Type()
+            Me.ListView1.Items(i).BackColor = Data.Tab(i).Color
         Next
     End Sub
 
