@@ -50,11 +50,11 @@ Public Module Data
             Dim ctrl As Control = this.Controls(i)
             ' Buttons with empty Text keep their style and back colour but still get the fore
             ' colour. Only direct children are recoloured, not controls nested in panels.
-            If TypeOf ctrl Is Button AndAlso CType(this.Controls(i), Button).Text <> "" Then
-                CType(this.Controls(i), Button).FlatStyle = FlatStyle.Flat
-                this.Controls(i).BackColor = COLOR_BUTTON
+            If TypeOf ctrl Is Button AndAlso ctrl.Text <> "" Then
+                CType(ctrl, Button).FlatStyle = FlatStyle.Flat
+                ctrl.BackColor = COLOR_BUTTON
             End If
-            If TypeOf ctrl Is ListView Then this.Controls(i).BackColor = COLOR_LIST
+            If TypeOf ctrl Is ListView Then ctrl.BackColor = COLOR_LIST
             ctrl.ForeColor = COLOR_FORE
         Next
     End Sub
